@@ -34,7 +34,7 @@ Public Class HandleExcel
         shapes = oSheet.Shapes
 
         For j = 1 To i - 1
-            nFilePath = nRootPath & "\image\Help" & j & ".png"
+            nFilePath = IO.Path.Combine(nRootPath, "image", "Help" & j & ".png")
             img = New Bitmap(nFilePath)
             width = img.Width
             height = img.Height

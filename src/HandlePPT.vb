@@ -43,7 +43,7 @@ Public Class HandlePPT
             ' The label is the slide number minus one, so in a new presentation slide 2 reads 手順1.
             objTextRng.Text = "手順" & objSlide.SlideNumber - 1
             objTextRng.Font.Size = 28
-            strPic = nRootPath & "\\image\\Help" & j & ".png"
+            strPic = IO.Path.Combine(nRootPath, "image", "Help" & j & ".png")
             img = New Bitmap(strPic)
             Console.WriteLine("wid :" & img.Width & " hei: " & img.Height)
             width = img.Width

@@ -29,7 +29,7 @@ Public Class HandleWord
         For j = 1 To i - 1
             oWord.Selection.TypeParagraph()
             oPara1 = oDoc.Content.Paragraphs.Add
-            nFilePath = nRootPath & "\image\Help" & j & ".png"
+            nFilePath = IO.Path.Combine(nRootPath, "image", "Help" & j & ".png")
             Console.Write(nFilePath)
             oPara1.Application.Selection.InlineShapes.AddPicture(nFilePath)
             oWord.Selection.TypeParagraph()
@@ -37,5 +37,6 @@ Public Class HandleWord
         Next
         Console.Write(filename)
         oDoc.SaveAs(filename)
+        Return True
     End Function
 End Class
