@@ -45,7 +45,7 @@ Public Class HandleExcel
                 height = 360 * (img.Height / img.Width)
             End If
 
-            If img.Height > 360 Then
+            If height > 360 Then
                 width = 360 * (img.Width / img.Height)
                 height = 360
             End If

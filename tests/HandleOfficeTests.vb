@@ -21,4 +21,32 @@ Public Class HandleOfficeTests
         Assert.True(New HandleWord().OpenFile(doc, 3, Root, True, "T"))
         Assert.Equal({"Tの操作手順"}.Concat(pictures).Concat(pictures), IO.File.ReadAllLines(doc).Where(Function(l) l <> ""))
     End Sub
+
+    <Fact>
+    Sub PowerPointScalesStepsToThe360PointLongSideAndAppendsAfterExistingSlides()
+        Dim steps = {vbTab & "28" & vbTab & "[picture " & Shot(1, 1920, 1080) & " at 100,110 360x202]", vbTab & "28" & vbTab & "[picture " & Shot(2, 300, 720) & " at 100,110 150x360]"}
+        Dim ppt = IO.Path.Combine(Root, "T.ppt")
+
+        Call New HandlePPT().OpenFile(ppt, 3, Root, False, "T")
+        Assert.Equal({"Tの操作手順" & vbTab & "46", "手順1" & steps(0), "手順2" & steps(1)}, IO.File.ReadAllLines(ppt))
+
+        Call New HandlePPT().OpenFile(ppt, 3, Root, True, "T")
+        Assert.Equal({"Tの操作手順" & vbTab & "46", "手順1" & steps(0), "手順2" & steps(1), "手順3" & steps(0), "手順4" & steps(1)}, IO.File.ReadAllLines(ppt))
+    End Sub
+
+    <Fact>
+    Sub ExcelStacksScaledScreenshotsOnAFreshSheet()
+        Dim sheet = "[picture " & Shot(1, 1920, 1080) & " at 10,10 360x202]" & vbTab & "[picture " & Shot(2, 300, 720) & " at 10,222 150x360]"
+        Dim xls = IO.Path.Combine(Root, "T.xls")
+
+        Call New HandleExcel().OpenFile(xls, 3, Root, False, "T")
+        Assert.Equal({"", sheet}, IO.File.ReadAllLines(xls))
+
+        Dim out = Console.Out, shown As New IO.StringWriter
+        Console.SetOut(shown)
+        Call New HandleExcel().OpenFile(xls, 3, Root, True, "T")
+        Console.SetOut(out)
+        Assert.Equal(String.Join(vbLf, {"", sheet, sheet}), shown.ToString().TrimEnd())
+        Assert.Equal({"", sheet}, IO.File.ReadAllLines(xls))
+    End Sub
 End Class
