@@ -22,7 +22,7 @@ Namespace Microsoft.Office.Interop.PowerPoint
             Add(0)
             For Each line In IO.File.ReadAllLines(filename)
                 Dim parts = line.Split(vbTab)
-                ActivePresentation.Slides.Add(New Slide With {.Text = parts(0), .Size = parts(1), .Pictures = parts.Skip(2).ToList()})
+                ActivePresentation.Slides.Add(New Slide With {.Owner = ActivePresentation.Slides, .Text = parts(0), .Size = parts(1), .Pictures = parts.Skip(2).ToList()})
             Next
             Return ActivePresentation
         End Function
