@@ -50,6 +50,7 @@ Public Class HandleExcel
                 height = 360
             End If
             shapes.AddPicture(nFilePath, Microsoft.Office.Core.MsoTriState.msoFalse, Microsoft.Office.Core.MsoTriState.msoTrue, 10, next_img, width, height)
+            img.Dispose()
             ' Each picture starts 10 points below the previous one.
             next_img = next_img + (height + 10)
         Next
