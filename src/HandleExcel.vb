@@ -4,18 +4,16 @@ Imports System.Drawing
 ''' Stacks numbered screenshots down a new worksheet, scaled to at most 360 points.
 ''' </summary>
 Public Class HandleExcel
-    Dim oXL, oWB, oWBs, oSheet, objSheets, objSheet, range, shapes As Object
+    Dim oXL, oWB, oWBs, oSheet, shapes As Object
     Dim j As Integer
     Dim width As Integer
     Dim height As Integer
     Dim nFilePath As String
     Dim next_img As Integer
     Dim img As Bitmap
-    Dim myFalse As Object
 
 
     Public Sub OpenFile(filename As Object, i As Integer, nRootPath As String, flag As Boolean, title As String)
-        myFalse = False
         ' Top of the first picture, in points.
         next_img = 10
         oXL = CreateObject("Excel.Application")
