@@ -19,8 +19,7 @@ Public Class HandleExcel
         oXL = CreateObject("Excel.Application")
         oWBs = oXL.Workbooks
         If flag Then
-            oSheet = oXL.Workbooks
-            oSheet.Open(filename)
+            oWBs.Open(filename)
             ' A fresh worksheet is added so the screenshots never overlap existing cell content.
             oSheet = oXL.Worksheets.Add
         Else
