@@ -4,7 +4,7 @@ Imports System.Drawing
 ''' Appends numbered screenshots to a Word document and saves it under the given file name.
 ''' </summary>
 Public Class HandleWord
-    Dim oWord, unit, count, oDoc As Object
+    Dim oWord, oDoc As Object
     Dim j As Integer
     Dim nFilePath As String
     Dim oPara1 As Word.Paragraph
@@ -14,11 +14,9 @@ Public Class HandleWord
         oWord.Visible = True
         If flag Then
             oDoc = oWord.Documents.Open(filename)
-            unit = Word.WdUnits.wdLine
             ' Moving the selection down by 60000 lines puts it at the end of the opened document,
             ' so new steps follow its existing content.
-            count = 60000
-            oWord.Selection.Move(unit, count)
+            oWord.Selection.Move(Word.WdUnits.wdLine, 60000)
         Else
             oDoc = oWord.Documents.Add
             oWord.Selection.TypeText(title & "の操作手順")
